@@ -1023,7 +1023,7 @@ errhand1:
         Dim sent As Boolean
 
         disnopen = True
-        frmSN.Show()
+        frmRPSN.Show()
 
         While disnopen
             Application.DoEvents()
