@@ -664,13 +664,7 @@ Module UDP
         Dim ack As Boolean
         'careful this might need to be adjusted
 
-        Dim cookie(3) As Byte
-        cookie(0) = 192
-        cookie(1) = 168
-        cookie(2) = 15
-        cookie(3) = 255
-
-        Dim ipx As IPAddress = New IPAddress(cookie)
+        Dim ipx As IPAddress = IPAddress.Parse(My.Settings.BroadcastAddress)
         thing(0) = &H4D 'M
         thing(1) = &H48 'H
         thing(2) = &H41 'A
@@ -717,13 +711,7 @@ Errhelper:
         Dim udpsocket As UdpClient
         Dim thing(10) As Byte
         Dim send(21) As Byte
-        Dim cookie(3) As Byte
-        cookie(0) = 192
-        cookie(1) = 168
-        cookie(2) = 15
-        cookie(3) = 69
-
-        Dim ipx As IPAddress = New IPAddress(cookie)
+        Dim ipx As IPAddress = IPAddress.Parse(My.Settings.MondoStartAddress)
         send(0) = &H53 'S
         send(1) = &H45 'E
         send(2) = &H4E 'N
