@@ -279,6 +279,7 @@ Public Class Form1
         LaunchWebpage(2)
     End Sub
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        WhichAP = 0
         OpenMondo()
         SendMondoStart(0)
         While (MondoIndex < Mondosize)
@@ -312,6 +313,7 @@ Public Class Form1
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
+        WhichAP = 0
         OpenMondo()
         While (MondoIndex < Mondosize)
             GotAck = False
@@ -334,6 +336,7 @@ Public Class Form1
     End Sub
 
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
+        WhichAP = 0
         OpenMondo()
         While (MondoIndex < Mondosize)
             GotAck = False

@@ -753,8 +753,9 @@ Errhelper:
     End Sub
 
     ''' <summary>
-    ''' Loads the chosen file into bytArray from index 0 and sets Mondosize to its length. A
-    ''' cancelled dialog leaves both unchanged.
+    ''' Loads the chosen file into bytArray from index 0, sets Mondosize to its length and starts
+    ''' the transfer over: MondoIndex back to 0, the "FMFW" header still to send. A cancelled dialog
+    ''' leaves all of these unchanged.
     ''' </summary>
     Public Sub OpenMondo()
         Dim txmondo As String
@@ -769,6 +770,8 @@ Errhelper:
         If mondodialog.ShowDialog() = DialogResult.OK Then
 
             txmondo = mondodialog.FileName
+            MondoIndex = 0
+            StartSent = False
             Dim Info As System.IO.FileInfo
             Info = My.Computer.FileSystem.GetFileInfo(txmondo)
             Mondosize = Info.Length
