@@ -673,6 +673,7 @@ Module UDP
 
         Try
             udpsocket = New UdpClient(10001)
+            udpsocket.EnableBroadcast = True
 
             Dim receiver As IPEndPoint = New IPEndPoint(ipx, 7)
 
