@@ -377,8 +377,9 @@ Public Class Form1
             Timedout = False
             ListenForACK()
             ProgressBar1.Maximum = 100
-            ' Floating-point division, so progress is not cut to 0, e.g. 512 / 2048 * 100 = 25.
-            ProgressBar1.Value = CInt((MondoIndex / Mondosize) * 100)
+            ' Floating-point division, so progress is not cut to 0, e.g. 512 / 2048 * 100 = 25. The
+            ' last block can run past the end of the file, so the count is capped at its size.
+            ProgressBar1.Value = CInt((Math.Min(MondoIndex, Mondosize) / Mondosize) * 100)
             StartWatchdog()
             While (GotAck = False And Timedout = False)
                 Application.DoEvents()
