@@ -8,6 +8,7 @@ NS_APP=pbx-app
 AP1_ADDR=10.201.1.2
 AP2_ADDR=10.201.2.2
 BROADCAST1=10.201.1.255
+STAND_IN=stubs/StandInAP/bin/Debug/net48/StandInAP.exe
 
 net_down() {
   for ns in pbx-app pbx-ap1 pbx-ap2; do
@@ -35,4 +36,12 @@ net_up() {
   # The program reads its host name's first two addresses (ListenToDFR).
   mkdir -p /etc/netns/pbx-app
   printf '127.0.0.1 localhost\n10.201.1.1 %s\n10.201.2.1 %s\n' "$(hostname)" "$(hostname)" > /etc/netns/pbx-app/hosts
+}
+
+# ap_start N FOLDER: stand-in access point N (1 or 2) in pbx-apN, serial number 1234-5678-0N,
+# name "Stand-in AP N"; its log is FOLDER/apN.log, a Mondo file sent to it FOLDER/apN.mdo.
+ap_start() {
+  ip netns exec "pbx-ap$1" mono "$STAND_IN" "10.201.$1.2" "1234-5678-0$1" "Stand-in AP $1" "$2/ap$1.mdo" > "$2/ap$1.log" 2>&1 &
+  for _ in $(seq 100); do grep -q ready "$2/ap$1.log" 2>/dev/null && return 0; sleep 0.2; done
+  echo "stand-in access point $1 did not start" >&2; return 1
 }

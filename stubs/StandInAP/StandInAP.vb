@@ -64,6 +64,7 @@ Module StandInAP
     Sub ServeCommands(imageFile As String)
         Dim listener As New TcpListener(IPAddress.Any, 7)
         listener.Start()
+        Console.WriteLine("stand-in access point ready")
         Dim image As Byte() = Nothing
         Dim received As Integer
         Do
