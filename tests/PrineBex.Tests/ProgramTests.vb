@@ -66,12 +66,8 @@ Public Class ProgramTests
 
     <Fact>
     Public Sub SetDockSNSendsTheFormToTheFirstRow()
-        Dim before As Integer = Log(1).Length
-        Dim pressed As IAsyncResult = Click(Main.Button8)
-        Fill(OpenForm(Of frmDockSN)(), "1234567890", 1, 1, "1,35,69,103,137,171")
-        WaitForHandler(pressed)
         Assert.EndsWith(": SDSN (67 bytes) serial 1234567890 pcb 0,0,4,0 model ""Dranono SmartDock MHSD-4"" code 2 mac 1,35,69,103,137,171",
-                        WaitForLog(1, before, "TCP"))
+                        SendsForm(Of frmDockSN)(Main.Button8, Sub(form) Fill(form, "1234567890", 1, 1, "1,35,69,103,137,171")))
     End Sub
 
     ''' <summary>
@@ -107,50 +103,32 @@ Public Class ProgramTests
 
     <Fact>
     Public Sub SetAPSNSendsTheFormToTheFirstRow()
-        Dim before As Integer = Log(1).Length
-        Dim pressed As IAsyncResult = Click(Main.Button11)
-        Fill(OpenForm(Of APSN)(), "2345-6789-01", 1, 1, "2,36,70,104,138,172")
-        WaitForHandler(pressed)
         Assert.EndsWith(": SAPS (67 bytes) serial 2345-6789-01 pcb 00.51 model ""Dranono Access Point MHAP-4P"" code 2 mac 2,36,70,104,138,172",
-                        WaitForLog(1, before, "TCP"))
+                        SendsForm(Of APSN)(Main.Button11, Sub(form) Fill(form, "2345-6789-01", 1, 1, "2,36,70,104,138,172")))
     End Sub
 
     <Fact>
     Public Sub SetDanteInterfaceSNSendsTheFormToTheFirstRow()
-        Dim before As Integer = Log(1).Length
-        Dim pressed As IAsyncResult = Click(Main.Button12)
-        Fill(OpenForm(Of frmRPSN)(), "3456789012", 3, 1, "3,37,71,105,139,173")
-        WaitForHandler(pressed)
         Assert.EndsWith(": SDIS (67 bytes) serial 3456789012 pcb 0,1,0,0 model ""Dranono Repeater MHRP-4"" code 2 mac 3,37,71,105,139,173",
-                        WaitForLog(1, before, "TCP"))
+                        SendsForm(Of frmRPSN)(Main.Button12, Sub(form) Fill(form, "3456789012", 3, 1, "3,37,71,105,139,173")))
     End Sub
 
     <Fact>
     Public Sub SetRepeaterSNSendsTheFormToTheFirstRow()
-        Dim before As Integer = Log(1).Length
-        Dim pressed As IAsyncResult = Click(Main.Button14)
-        Fill(OpenForm(Of frmRPSN)(), "4567890123", 2, 0, "4,38,72,106,140,174")
-        WaitForHandler(pressed)
         Assert.EndsWith(": SRPS (67 bytes) serial 4567890123 pcb 0,0,5,0 model ""Dranono Repeater MHRP-8"" code 1 mac 4,38,72,106,140,174",
-                        WaitForLog(1, before, "TCP"))
+                        SendsForm(Of frmRPSN)(Main.Button14, Sub(form) Fill(form, "4567890123", 2, 0, "4,38,72,106,140,174")))
     End Sub
 
     <Fact>
     Public Sub SetDockMACAddressSendsTheTypedMACToTheFirstRow()
-        Dim before As Integer = Log(1).Length
-        Dim pressed As IAsyncResult = Click(Main.Button9)
-        FillMac(OpenForm(Of MACAdd)(), "5,39,73,107,141,175")
-        WaitForHandler(pressed)
-        Assert.EndsWith(": SDMA (10 bytes) mac 5,39,73,107,141,175", WaitForLog(1, before, "TCP"))
+        Assert.EndsWith(": SDMA (10 bytes) mac 5,39,73,107,141,175",
+                        SendsForm(Of MACAdd)(Main.Button9, Sub(form) FillMac(form, "5,39,73,107,141,175")))
     End Sub
 
     <Fact>
     Public Sub SetAPMACAddressSendsTheTypedMACToTheFirstRow()
-        Dim before As Integer = Log(1).Length
-        Dim pressed As IAsyncResult = Click(Main.Button10)
-        FillMac(OpenForm(Of MACAdd)(), "6,40,74,108,142,176")
-        WaitForHandler(pressed)
-        Assert.EndsWith(": SAPM (10 bytes) mac 6,40,74,108,142,176", WaitForLog(1, before, "TCP"))
+        Assert.EndsWith(": SAPM (10 bytes) mac 6,40,74,108,142,176",
+                        SendsForm(Of MACAdd)(Main.Button10, Sub(form) FillMac(form, "6,40,74,108,142,176")))
     End Sub
 
     <Fact>
@@ -198,6 +176,17 @@ Public Class ProgramTests
         SendsMondoFile(Main.Button3, 1, 512)
         Assert.EndsWith(":10001: SENDMONDO size 512", WaitForLog(1, before, "UDP 49153"))
     End Sub
+
+    ''' <summary>
+    ''' Presses the button, fills the form it opens and returns what the first row's stand-in logs.
+    ''' </summary>
+    Private Shared Function SendsForm(Of T As Form)(button As Button, fill As Action(Of T)) As String
+        Dim before As Integer = Log(1).Length
+        Dim pressed As IAsyncResult = Click(button)
+        fill(OpenForm(Of T)())
+        WaitForHandler(pressed)
+        Return WaitForLog(1, before, "TCP")
+    End Function
 
     Private Shared Sub SendsMondoFile(button As Button, ap As Integer, size As Integer)
         Dim before As Integer = Log(ap).Length
