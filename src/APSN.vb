@@ -13,6 +13,19 @@ Public Class APSN
 
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        ' SendAPSN sends the 12 characters as typed, dashes included.
+        If TextBox1.TextLength < 12 Then
+            MsgBox("Please enter 12 digit serial number")
+            Exit Sub
+        End If
+        If ComboBox1.SelectedIndex < 0 Then
+            MsgBox("Please select PCB version")
+            Exit Sub
+        End If
+        If ComboBox2.SelectedIndex < 0 Then
+            MsgBox("Please select Model")
+            Exit Sub
+        End If
 
         Dim st As String = ComboBox1.SelectedItem
         ' Character codes are stored with the dot included, so "00.30" gives 48,48,46,51,48.
@@ -40,13 +53,13 @@ Public Class APSN
         UDP.SN(9) = Val(Mid(TextBox1.Text, 12, 1))
 
         UDP.SNString = TextBox1.Text
-        ' Val reads each field as decimal, so "20" gives 20.
-        UDP.MacAddress(0) = Val(m1.Text)
-        UDP.MacAddress(1) = Val(m2.Text)
-        UDP.MacAddress(2) = Val(m3.Text)
-        UDP.MacAddress(3) = Val(m4.Text)
-        UDP.MacAddress(4) = Val(m5.Text)
-        UDP.MacAddress(5) = Val(m6.Text)
+        ' Each field is a hexadecimal octet, so "20" gives 32 and "AB" 171.
+        UDP.MacAddress(0) = Val("&H" & m1.Text)
+        UDP.MacAddress(1) = Val("&H" & m2.Text)
+        UDP.MacAddress(2) = Val("&H" & m3.Text)
+        UDP.MacAddress(3) = Val("&H" & m4.Text)
+        UDP.MacAddress(4) = Val("&H" & m5.Text)
+        UDP.MacAddress(5) = Val("&H" & m6.Text)
 
         UDP.apsnopen = False
         Me.Close()

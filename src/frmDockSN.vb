@@ -53,13 +53,13 @@ Public Class frmDockSN
         UDP.DockSN(9) = Val(Mid(TextBox1.Text, 12, 1))
         UDP.DockSNstring = TextBox1.Text
 
-        ' Val reads each octet as decimal, so "20" gives 20. An "&H" prefix is needed for hex.
-        UDP.DockMacAddress(0) = Val(m1.Text)
-        UDP.DockMacAddress(1) = Val(m2.Text)
-        UDP.DockMacAddress(2) = Val(m3.Text)
-        UDP.DockMacAddress(3) = Val(m4.Text)
-        UDP.DockMacAddress(4) = Val(m5.Text)
-        UDP.DockMacAddress(5) = Val(m6.Text)
+        ' Each box is a hexadecimal octet, so "20" stores 32 and "AB" 171.
+        UDP.DockMacAddress(0) = Val("&H" & m1.Text)
+        UDP.DockMacAddress(1) = Val("&H" & m2.Text)
+        UDP.DockMacAddress(2) = Val("&H" & m3.Text)
+        UDP.DockMacAddress(3) = Val("&H" & m4.Text)
+        UDP.DockMacAddress(4) = Val("&H" & m5.Text)
+        UDP.DockMacAddress(5) = Val("&H" & m6.Text)
 
         UDP.docksnopen = False
         Close()

@@ -56,13 +56,13 @@ Public Class frmRPSN
         UDP.DISNstring = TextBox1.Text
 
 
-        ' Val reads each box as decimal, so "20" stores 20.
-        UDP.DIMacAddress(0) = Val(m1.Text)
-        UDP.DIMacAddress(1) = Val(m2.Text)
-        UDP.DIMacAddress(2) = Val(m3.Text)
-        UDP.DIMacAddress(3) = Val(m4.Text)
-        UDP.DIMacAddress(4) = Val(m5.Text)
-        UDP.DIMacAddress(5) = Val(m6.Text)
+        ' Each box is a hexadecimal octet, so "20" stores 32 and "AB" 171.
+        UDP.DIMacAddress(0) = Val("&H" & m1.Text)
+        UDP.DIMacAddress(1) = Val("&H" & m2.Text)
+        UDP.DIMacAddress(2) = Val("&H" & m3.Text)
+        UDP.DIMacAddress(3) = Val("&H" & m4.Text)
+        UDP.DIMacAddress(4) = Val("&H" & m5.Text)
+        UDP.DIMacAddress(5) = Val("&H" & m6.Text)
         UDP.disnopen = False
         Close()
 

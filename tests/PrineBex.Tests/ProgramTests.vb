@@ -67,25 +67,29 @@ Public Class ProgramTests
     <Fact>
     Public Sub SetDockSNSendsTheFormToTheFirstRow()
         Assert.EndsWith(": SDSN (67 bytes) serial 1234567890 pcb 0,0,4,0 model ""Dranono SmartDock MHSD-4"" code 2 mac 1,35,69,103,137,171",
-                        SendsForm(Of frmDockSN)(Main.Button8, Sub(form) Fill(form, "1234567890", 1, 1, "1,35,69,103,137,171")))
+                        SendsForm(Of frmDockSN)(Main.Button8, Sub(form) Fill(form, "1234567890", 1, 1, "01,23,45,67,89,AB")))
     End Sub
 
     ''' <summary>
-    ''' frmDockSN and frmRPSN add the dashes as one types, and send nothing until the serial number,
-    ''' the PCB version and the model are all given.
+    ''' frmDockSN and frmRPSN add the dashes as one types; they and APSN send nothing until the serial
+    ''' number, the PCB version and the model are all given.
     ''' </summary>
     <Fact>
     Public Sub SerialNumberFormsRefuseIncompleteEntries()
-        For Each job As (Button As Button, Form As String) In {(Main.Button8, "frmDockSN"), (Main.Button14, "frmRPSN")}
+        For Each job As (Button As Button, Form As String, Start As String, Finish As String, Sent As String) In
+                {(Main.Button8, "frmDockSN", "1234567", "890", " serial 1234567890 pcb 0,0,3,0 "),
+                 (Main.Button14, "frmRPSN", "1234567", "890", " serial 1234567890 pcb 0,0,3,0 "),
+                 (Main.Button11, "APSN", "1234-567", "8-90", " serial 1234-5678-90 pcb 00.30 ")}
             Dim before As Integer = Log(1).Length
             Dim pressed As IAsyncResult = Click(job.Button)
             Dim form As Form = OpenForm(job.Form)
             Dim program As Button = CType(form.Controls("Button1"), Button)
-            Type(form, "TextBox1", "1234567")
+            OnUi(Sub() form.Controls("TextBox1").Text = "")
+            Type(form, "TextBox1", job.Start)
             Assert.Equal("1234-567", OnUi(Function() form.Controls("TextBox1").Text))
             Click(program)
             Assert.Equal("Please enter 12 digit serial number", AnswerMessage())
-            Type(form, "TextBox1", "890")
+            Type(form, "TextBox1", job.Finish)
             Assert.Equal("1234-5678-90", OnUi(Function() form.Controls("TextBox1").Text))
             Click(program)
             Assert.Equal("Please select PCB version", AnswerMessage())
@@ -97,38 +101,38 @@ Public Class ProgramTests
             OnUi(Sub() CType(form.Controls("ComboBox2"), ComboBox).SelectedIndex = 0)
             Click(program)
             WaitForHandler(pressed)
-            WaitForLog(1, before, " serial 1234567890 pcb 0,0,3,0 ")
+            WaitForLog(1, before, job.Sent)
         Next
     End Sub
 
     <Fact>
     Public Sub SetAPSNSendsTheFormToTheFirstRow()
         Assert.EndsWith(": SAPS (67 bytes) serial 2345-6789-01 pcb 00.51 model ""Dranono Access Point MHAP-4P"" code 2 mac 2,36,70,104,138,172",
-                        SendsForm(Of APSN)(Main.Button11, Sub(form) Fill(form, "2345-6789-01", 1, 1, "2,36,70,104,138,172")))
+                        SendsForm(Of APSN)(Main.Button11, Sub(form) Fill(form, "2345-6789-01", 1, 1, "02,24,46,68,8A,AC")))
     End Sub
 
     <Fact>
     Public Sub SetDanteInterfaceSNSendsTheFormToTheFirstRow()
         Assert.EndsWith(": SDIS (67 bytes) serial 3456789012 pcb 0,1,0,0 model ""Dranono Repeater MHRP-4"" code 2 mac 3,37,71,105,139,173",
-                        SendsForm(Of frmRPSN)(Main.Button12, Sub(form) Fill(form, "3456789012", 3, 1, "3,37,71,105,139,173")))
+                        SendsForm(Of frmRPSN)(Main.Button12, Sub(form) Fill(form, "3456789012", 3, 1, "03,25,47,69,8B,AD")))
     End Sub
 
     <Fact>
     Public Sub SetRepeaterSNSendsTheFormToTheFirstRow()
         Assert.EndsWith(": SRPS (67 bytes) serial 4567890123 pcb 0,0,5,0 model ""Dranono Repeater MHRP-8"" code 1 mac 4,38,72,106,140,174",
-                        SendsForm(Of frmRPSN)(Main.Button14, Sub(form) Fill(form, "4567890123", 2, 0, "4,38,72,106,140,174")))
+                        SendsForm(Of frmRPSN)(Main.Button14, Sub(form) Fill(form, "4567890123", 2, 0, "04,26,48,6A,8C,AE")))
     End Sub
 
     <Fact>
     Public Sub SetDockMACAddressSendsTheTypedMACToTheFirstRow()
         Assert.EndsWith(": SDMA (10 bytes) mac 5,39,73,107,141,175",
-                        SendsForm(Of MACAdd)(Main.Button9, Sub(form) FillMac(form, "5,39,73,107,141,175")))
+                        SendsForm(Of MACAdd)(Main.Button9, Sub(form) FillMac(form, "05,27,49,6B,8D,AF")))
     End Sub
 
     <Fact>
     Public Sub SetAPMACAddressSendsTheTypedMACToTheFirstRow()
         Assert.EndsWith(": SAPM (10 bytes) mac 6,40,74,108,142,176",
-                        SendsForm(Of MACAdd)(Main.Button10, Sub(form) FillMac(form, "6,40,74,108,142,176")))
+                        SendsForm(Of MACAdd)(Main.Button10, Sub(form) FillMac(form, "06,28,4A,6C,8E,B0")))
     End Sub
 
     <Fact>
