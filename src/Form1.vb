@@ -17,8 +17,9 @@ Public Class Form1
     Public Timer3Ticked As Integer
     Public DevCount As Integer
     ''' <summary>
-    ''' A Thread object can be started only once, so this instance serves the first search only;
-    ''' Button2_Click starts a fresh thread of its own.
+    ''' A Thread object can be started only once, so this instance serves the first search;
+    ''' Button2_Click puts a fresh one here once that search has ended, so the jobs that stop the
+    ''' search still reach it.
     ''' </summary>
     Dim Searchthread As New System.Threading.Thread(AddressOf ListenToDFR)
     Public DebugMode As Boolean
@@ -97,8 +98,10 @@ Public Class Form1
         Label3.Text = "Searching"
         Label3.TextAlign = ContentAlignment.MiddleCenter
         BroadcastToDFR()
-        Dim SearchThread As New System.Threading.Thread(AddressOf ListenToDFR)
-        SearchThread.Start()
+        If Not Searchthread.IsAlive Then
+            Searchthread = New System.Threading.Thread(AddressOf ListenToDFR)
+            Searchthread.Start()
+        End If
         ' Blocks this click handler until found is set, pumping messages so the timers keep
         ' ticking and the list keeps filling meanwhile.
         While found = False

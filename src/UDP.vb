@@ -76,8 +76,8 @@ Module UDP
 
 
     Public Sub ListenToDFR()
+        Dim udpsocket As UdpClient
         Try
-            Dim udpsocket As UdpClient
             Dim thing(4) As Byte
             Dim counter As Integer = 0
             Dim ack As Boolean
@@ -480,15 +480,16 @@ Module UDP
                 End If
                 System.Threading.Thread.Sleep(2000)
             Loop
+            udpsocket.Close()
         Catch ex As Exception
             ' Error number 5 is dropped silently and any other error is shown. Either way the
-            ' search ends here and SearchThreadDone is set.
+            ' search ends here, SearchThreadDone is set and port 7 is let go.
             If Err.Number <> 5 Then
                 MsgBox("Error in DUVHF Discovery: " & Err.Description)
             End If
             SearchThreadDone = True
-            If udp IsNot Nothing Then
-                udp.Close()
+            If udpsocket IsNot Nothing Then
+                udpsocket.Close()
             End If
         End Try
     End Sub

@@ -135,6 +135,10 @@ Public Class ProgramTests
                         SendsForm(Of MACAdd)(Main.Button10, Sub(form) FillMac(form, "06,28,4A,6C,8E,B0")))
     End Sub
 
+    ''' <summary>
+    ''' Identify stops the search, which lets go of UDP port 7: a socket that shares no address, as
+    ''' on Windows, can bind it again.
+    ''' </summary>
     <Fact>
     Public Sub IdentifySendsSAPIToTheAccessPointOfItsRow()
         Dim before As Integer() = {Log(1).Length, Log(2).Length}
@@ -142,7 +146,20 @@ Public Class ProgramTests
         WaitForHandler(Click(Main.Button18))
         Assert.EndsWith(": SAPI (4 bytes)", WaitForLog(1, before(0), "TCP"))
         Assert.EndsWith(": SAPI (4 bytes)", WaitForLog(2, before(1), "TCP"))
+        WaitFor(Function() If(Port7IsFree(), "", Nothing), 10)
     End Sub
+
+    Private Shared Function Port7IsFree() As Boolean
+        Using probe As New Socket(AddressFamily.InterNetwork, SocketType.Dgram, ProtocolType.Udp)
+            probe.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, False)
+            Try
+                probe.Bind(New Net.IPEndPoint(Net.IPAddress.Any, 7))
+                Return True
+            Catch ex As SocketException
+                Return False
+            End Try
+        End Using
+    End Function
 
     <Fact>
     Public Sub ResetSendsSAPRToTheAccessPointOfItsRow()
