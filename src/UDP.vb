@@ -173,7 +173,7 @@ Module UDP
                 APAddress2 = APAddress1
                 cookie = APAddress2.GetAddressBytes
                 cookie(3) = &HFF
-                ip1 = APAddress2
+                ip1 = New IPAddress(cookie)
                 APAddress = ip1.ToString
             End If
 
