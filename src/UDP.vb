@@ -1173,7 +1173,8 @@ errhand1:
 
     ''' <summary>
     ''' Sends the 8-byte "FMFW" header, with Mondosize big-endian in bytes 4-7, to the unit chosen
-    ''' by WhichAP. bytArray and MondoIndex are not touched.
+    ''' by WhichAP. bytArray and MondoIndex are not touched. A failed send is thrown on, so the caller
+    ''' does not mark the header as sent.
     ''' </summary>
     Public Sub SendMondoStartTCP()
         Dim receiver As TcpClient
@@ -1218,7 +1219,7 @@ errhand1:
             If receiver IsNot Nothing Then
                 receiver.Close()
             End If
-
+            Throw
         End Try
 
     End Sub
