@@ -181,6 +181,7 @@ Public Class Form1
     ''' </summary>
     Sub Delay60()
         delaydone = False
+        delaycount = 0
         DelayTimer.Interval = 1000
         DelayTimer.Enabled = True
         Label3.Visible = True

@@ -531,8 +531,8 @@ Module UDP
 
             Dim bytesRecv As Byte()
 
-            ' Blocks without a timeout. The 500 ms pause only lets the reply queue first.
-            bytesRecv = udpsocket.Receive(receiver)
+            ' Reads only what arrived during the 500 ms pause, so no answer does not block.
+            If udpsocket.Available > 0 Then bytesRecv = udpsocket.Receive(receiver)
 
             If bytesRecv IsNot Nothing AndAlso bytesRecv.Length >= 41 AndAlso (bytesRecv(0) = &H4D And bytesRecv(1) = &H57 And bytesRecv(2) = &H52) Then
                 Form1.Timer1.Enabled = False
@@ -558,7 +558,7 @@ Module UDP
 
                 found = True
             End If
-
+            udpsocket.Close()
 
         Catch ex As Exception
             SearchThreadDone = True
@@ -599,6 +599,7 @@ Module UDP
                     Exit Sub
                 End If
             Loop
+            udpsocket.Close()
 
         Catch ex As Exception
             SearchThreadDone = True
@@ -636,6 +637,8 @@ Module UDP
             Dim receiver As IPEndPoint = New IPEndPoint(ipx, 7)
 
             udpsocket.Send(thing, 4, receiver)
+            ' Port 10001 is let go before ListenForCRC binds it for the reply.
+            udpsocket.Close()
 
             Dim recv As ThreadStart = New ThreadStart(AddressOf ListenForCRC)
 
@@ -871,20 +874,19 @@ errhand1:
                     SendMondoData()
                     Exit Sub
                 End If
-            Else
-                If udpsocket IsNot Nothing Then
-                    udpsocket.Close()
-                End If
-
-                ' A missing ACK still leads to SendMondoData, which sends the block at the current
-                ' MondoIndex, so the transfer moves on. timeoutcount only records how often this
-                ' path ran.
-                System.Threading.Thread.Sleep(100)
-                SendMondoData()
-
-                timeoutcount += 1
-                Form1.Label11.Text = timeoutcount
             End If
+            If udpsocket IsNot Nothing Then
+                udpsocket.Close()
+            End If
+
+            ' A missing ACK, or a datagram that is not one, still leads to SendMondoData, which
+            ' sends the block at the current MondoIndex, so the transfer moves on. timeoutcount
+            ' only records how often this path ran.
+            System.Threading.Thread.Sleep(100)
+            SendMondoData()
+
+            timeoutcount += 1
+            Form1.Label11.Text = timeoutcount
 
         Catch ex As Exception
             SearchThreadDone = True
@@ -1270,6 +1272,7 @@ errhand1:
             If receiver IsNot Nothing Then
                 receiver.Close()
             End If
+            MondoIndex -= 512
         End Try
 
 
@@ -1358,8 +1361,8 @@ errhand1:
 
         Catch ex As Exception
             SearchThreadDone = True
-            If udp IsNot Nothing Then
-                udp.Close()
+            If listener IsNot Nothing Then
+                listener.Close()
             End If
         End Try
 
@@ -1429,8 +1432,8 @@ errhand1:
 
         Catch ex As Exception
             SearchThreadDone = True
-            If udp IsNot Nothing Then
-                udp.Close()
+            If listener IsNot Nothing Then
+                listener.Close()
             End If
         End Try
 
@@ -1455,6 +1458,7 @@ errhand1:
             listener.Start()
             Do Until IPTimeout
             Loop
+            listener.Stop()
 
         Catch ex As Exception
             SearchThreadDone = True
