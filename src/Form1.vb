@@ -148,7 +148,7 @@ Public Class Form1
             End If
         End If
         Label13.Text = "Last Response Time: " + CStr(ResponseTime.Seconds - 2)
-        Label14.Text = "Missed: " + CStr(missedrepsonses)
+        Label14.Text = "Missed: " + CStr(missedresponses)
         Label15.Text = "Sent: " + CStr(BroadcastCount)
         Label16.Text = "Received: " + CStr(RXCount)
 

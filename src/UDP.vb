@@ -65,7 +65,7 @@ Module UDP
     Public ResponseTime As TimeSpan
     Public GotResponse As Boolean
     Public thistarget As Integer
-    Public missedrepsonses As Integer
+    Public missedresponses As Integer
     Public BroadcastCount As Integer
     Public RXCount As Integer
     Public found As Boolean
@@ -106,7 +106,7 @@ Module UDP
             Dim IPcount As Integer
             Dim t As Integer
             Dim a As IPAddress
-            Dim ReponseTimerStart As DateTime
+            Dim ResponseTimerStart As DateTime
             'now do the send
             targetcount = 0
             ' IPFound(t) lines up with serverIPs(t), and only IPv4 entries are marked 1 and
@@ -357,9 +357,9 @@ Module UDP
                             ' rather than sends. ResponseTime measures from that send to a reply
                             ' from 192.168.15.106.
                             BroadcastCount = BroadcastCount + 1
-                            If Not GotResponse Then missedrepsonses = missedrepsonses + 1
+                            If Not GotResponse Then missedresponses = missedresponses + 1
                             GotResponse = False
-                            ReponseTimerStart = DateTime.Now
+                            ResponseTimerStart = DateTime.Now
                         End If
                         APAddress = mybroadcast2.Address.ToString
                         mybroadcast2.Port = 7
@@ -447,8 +447,8 @@ Module UDP
                     ack = False
                     BLAddress = BytesRecv(3) & "." & BytesRecv(4) & "." & BytesRecv(5) & "." & BytesRecv(6)
                     If BLAddress = "192.168.15.106" Then
-                        Dim ReponseTimerStop As DateTime = DateTime.Now
-                        ResponseTime = ReponseTimerStop - ReponseTimerStart
+                        Dim ResponseTimerStop As DateTime = DateTime.Now
+                        ResponseTime = ResponseTimerStop - ResponseTimerStart
                         GotResponse = True
                         RXCount = RXCount + 1
                     End If

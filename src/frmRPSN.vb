@@ -1,5 +1,5 @@
 Public Class frmRPSN
-    Private Sub frmSN_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmRPSN_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ComboBox1.Items.Add("00.30")
         ComboBox1.Items.Add("00.40")
         ComboBox1.Items.Add("00.50")
@@ -10,7 +10,7 @@ Public Class frmRPSN
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim pw As String
+        Dim pcb As String
         ' MaxLength is 12, so only exactly 12 characters, dashes included, get past here.
         If TextBox1.TextLength < 12 Then
             MsgBox("Please enter 12 digit serial number")
@@ -26,15 +26,15 @@ Public Class frmRPSN
             Exit Sub
         End If
 
-        pw = ComboBox1.SelectedItem
+        pcb = ComboBox1.SelectedItem
 
         ' One field per character of the revision text, dot included; "01.00" gives 0,1,0,0,0, as
         ' Val of "." is 0.
-        UDP.DIPCB(0) = Val(Mid(pw, 1, 1))
-        UDP.DIPCB(1) = Val(Mid(pw, 2, 1))
-        UDP.DIPCB(2) = Val(Mid(pw, 3, 1))
-        UDP.DIPCB(3) = Val(Mid(pw, 4, 1))
-        UDP.DIPCB(4) = Val(Mid(pw, 5, 1))
+        UDP.DIPCB(0) = Val(Mid(pcb, 1, 1))
+        UDP.DIPCB(1) = Val(Mid(pcb, 2, 1))
+        UDP.DIPCB(2) = Val(Mid(pcb, 3, 1))
+        UDP.DIPCB(3) = Val(Mid(pcb, 4, 1))
+        UDP.DIPCB(4) = Val(Mid(pcb, 5, 1))
 
         ' Model code is the 1-based list position, so item order in Load fixes it: MHRP-8 is 1,
         ' MHRP-4 is 2.
