@@ -78,13 +78,9 @@ Module UDP
     Public Sub ListenToDFR()
         Dim udpsocket As UdpClient
         Try
-            Dim thing(4) As Byte
-            Dim counter As Integer = 0
-            Dim ack As Boolean
             Dim send(10) As Byte
             Dim cookie(3) As Byte
             Dim sent As Byte
-            Dim receiver As IPEndPoint
             Dim APAddress1 As IPAddress = New IPAddress(3)
             Dim APAddress2 As IPAddress = New IPAddress(3)
             Dim APAddress3 As IPAddress = New IPAddress(3)
@@ -99,11 +95,9 @@ Module UDP
             Dim replycount As Short
             Dim targetcount As Short
             Dim cntr As Short
-            Dim Mask(10) As String
             Dim MyHostName = System.Net.Dns.GetHostName()
             Dim adds As Short = Len(System.Net.Dns.GetHostEntry(MyHostName).AddressList.Length)
             Dim serverIPs() As IPAddress = Dns.GetHostAddresses(MyHostName)
-            Dim IPcount As Integer
             Dim t As Integer
             Dim a As IPAddress
             Dim ResponseTimerStart As DateTime
@@ -113,7 +107,6 @@ Module UDP
             ' counted in targetcount. More than 13 host addresses overflow IPFound and end the
             ' search in the Catch.
             For Each a In serverIPs
-                IPcount += 1
                 If Not a.IsIPv6LinkLocal And a.AddressFamily <> System.Net.Sockets.AddressFamily.InterNetworkV6 Then
                     IPFound(t) = 1
                     targetcount += 1
@@ -444,7 +437,6 @@ Module UDP
                 End If
                 'mod 13OCT2017
                 If BytesRecv IsNot Nothing AndAlso BytesRecv.Length >= 41 AndAlso (BytesRecv(0) = &H4D And BytesRecv(1) = &H57 And BytesRecv(2) = &H52) Then
-                    ack = False
                     BLAddress = BytesRecv(3) & "." & BytesRecv(4) & "." & BytesRecv(5) & "." & BytesRecv(6)
                     If BLAddress = "192.168.15.106" Then
                         Dim ResponseTimerStop As DateTime = DateTime.Now
@@ -496,9 +488,6 @@ Module UDP
 
     Public Sub ListenToDFROnce()
         Dim udpsocket As UdpClient
-        Dim thing(4) As Byte
-        Dim counter As Integer = 0
-        Dim ack As Boolean
         Dim send(10) As Byte
         Dim cookie(3) As Byte
         Dim sent As Byte
@@ -536,7 +525,6 @@ Module UDP
 
             If bytesRecv IsNot Nothing AndAlso bytesRecv.Length >= 41 AndAlso (bytesRecv(0) = &H4D And bytesRecv(1) = &H57 And bytesRecv(2) = &H52) Then
                 Form1.Timer1.Enabled = False
-                ack = False
                 BLAddress = bytesRecv(3) & "." & bytesRecv(4) & "." & bytesRecv(5) & "." & bytesRecv(6)
                 ' Nothing here clears BLSN(ListCount) or BLName(ListCount), so the text is
                 ' appended to whatever the slot already holds.
@@ -578,9 +566,6 @@ Module UDP
     ''' </summary>
     Public Sub ListenForCRC()
         Dim udpsocket As UdpClient
-        Dim thing(4) As Byte
-        Dim counter As Integer = 0
-        Dim ack As Boolean
 
         Try
             udpsocket = New UdpClient(10001)
@@ -614,8 +599,6 @@ Module UDP
     Public Sub RequestMondoCRC()
         Dim udpsocket As UdpClient
         Dim thing(10) As Byte
-        Dim counter As Integer = 0
-        Dim ack As Boolean
         'careful this might need to be adjusted
 
         Dim cookie(3) As Byte
@@ -664,8 +647,6 @@ Module UDP
     Public Sub BroadcastToDFR()
         Dim udpsocket As UdpClient
         Dim thing(10) As Byte
-        Dim counter As Integer = 0
-        Dim ack As Boolean
         'careful this might need to be adjusted
 
         Dim ipx As IPAddress = IPAddress.Parse(My.Settings.BroadcastAddress)
@@ -714,7 +695,6 @@ Errhelper:
 
     Public Sub SendMondoStart(file As Integer)
         Dim udpsocket As UdpClient
-        Dim thing(10) As Byte
         Dim send(21) As Byte
         Dim ipx As IPAddress = IPAddress.Parse(My.Settings.MondoStartAddress)
         send(0) = &H53 'S
@@ -801,10 +781,6 @@ errhand1:
 
     Public Sub ListenForACK()
         Dim udpsocket As UdpClient
-        Dim thing(4) As Byte
-        Dim counter As Integer = 0
-        Dim timeout As Boolean
-        Dim sent As Byte
 
         Try
             GotAck = True 'fake it out for now
@@ -831,10 +807,6 @@ errhand1:
     ''' </summary>
     Public Sub ListenForACKUDP()
         Dim udpsocket As UdpClient
-        Dim thing(4) As Byte
-        Dim counter As Integer = 0
-        Dim ack As Boolean
-        Dim timeout As Boolean
 
         Dim timelimit As ULong
         Try
@@ -933,7 +905,6 @@ errhand1:
     Public Sub SendDockSN()
         Dim receiver As TcpClient
         Dim data(1024) As Byte
-        Dim cookie(3) As Byte
 
         docksnopen = True
         frmDockSN.Show()
@@ -1014,8 +985,6 @@ errhand1:
     Public Sub SendDISN()
         Dim receiver As TcpClient
         Dim data(1024) As Byte
-        Dim cookie(3) As Byte
-        Dim sent As Boolean
 
         disnopen = True
         frmRPSN.Show()
@@ -1043,10 +1012,6 @@ errhand1:
         data(13) = Val(DISNstring(11)) 'number
         data(14) = 0
         data(15) = 0
-
-        Dim makePCBstring As String = ""
-        makePCBstring = "00.10"
-
 
         data(14) = DIPCB(0)
         data(15) = DIPCB(1)
@@ -1097,8 +1062,6 @@ errhand1:
     Public Sub SendRepeaterSN()
         Dim receiver As TcpClient
         Dim data(1024) As Byte
-        Dim cookie(3) As Byte
-        Dim sent As Boolean
 
         disnopen = True
         frmRPSN.Show()
@@ -1126,9 +1089,6 @@ errhand1:
         data(13) = Val(DISNstring(11)) 'number
         data(14) = 0
         data(15) = 0
-
-        Dim makePCBstring As String = ""
-        makePCBstring = "00.10"
 
         data(14) = DIPCB(0)
         data(15) = DIPCB(1)
@@ -1181,12 +1141,6 @@ errhand1:
     Public Sub SendMondoStartTCP()
         Dim receiver As TcpClient
         Dim data(1024) As Byte
-        Dim cookie(4) As Byte
-        Dim sent As Boolean
-        cookie(0) = 192
-        cookie(1) = 168
-        cookie(2) = 15
-        cookie(3) = 88
 
         ' WhichAP is untyped, so CInt must be able to convert whatever was stored there. A failure
         ' throws before the Try.
@@ -1229,14 +1183,6 @@ errhand1:
     Public Sub TCPBroadcast()
         Dim receiver As TcpClient
         Dim data(1024) As Byte
-        Dim cookie(3) As Byte
-        Dim sent As Boolean
-        cookie(0) = &HFF
-        cookie(1) = &HFF
-        cookie(2) = &HFF
-        cookie(3) = &HFF
-
-        Dim ipx As IPAddress = New IPAddress(cookie)
 
         data(0) = &H4D 'M
         data(1) = &H48 'H
@@ -1281,8 +1227,6 @@ errhand1:
         Dim receiver As TcpClient
         Dim data(1024) As Byte
         Dim data2(3) As Byte
-        Dim cookie(3) As Byte
-        Dim sent As Boolean
         Dim t As Integer
 
         'sent 512 bytes at a time.
@@ -1374,7 +1318,6 @@ errhand1:
     Public Sub SendCRCcheck()
         Dim receiver As TcpClient
         Dim data(1024) As Byte
-        Dim cookie(3) As Byte
 
 
         GetAPAddNum(0)
@@ -1413,7 +1356,6 @@ errhand1:
     Public Sub WaitForCRC()
         Dim listener As TcpClient
         Dim data(1024) As Byte
-        Dim cookie(3) As Byte
         GetAPAddNum(0)
         Try
             listener = New TcpClient
@@ -1440,11 +1382,7 @@ errhand1:
     End Sub
     Public Sub ListenToWIFI()
         Dim listener As TcpListener
-        Dim thing(4) As Byte
-        Dim counter As Integer = 0
-        Dim ack As Boolean
         Dim cookie(3) As Byte
-        Dim t As Integer
 
         Try
             cookie(0) = 192
@@ -1473,8 +1411,6 @@ errhand1:
     Public Sub SendDockMAC()
         Dim receiver As TcpClient
         Dim data(1024) As Byte
-        Dim cookie(3) As Byte
-        Dim sent As Boolean
 
         macopen = True
         MACAdd.Show()
@@ -1519,8 +1455,6 @@ errhand1:
     Public Sub SendAPMAC()
         Dim receiver As TcpClient
         Dim data(1024) As Byte
-        Dim cookie(3) As Byte
-        Dim sent As Boolean
 
         macopen = True
         MACAdd.Show()
@@ -1572,8 +1506,6 @@ errhand1:
     Public Sub SendAPSN()
         Dim receiver As TcpClient
         Dim data(1024) As Byte
-        Dim cookie(3) As Byte
-        Dim sent As Boolean
 
         apsnopen = True
         APSN.Show()
@@ -1650,9 +1582,6 @@ errhand1:
     Public Sub SendAPIdentify(dev As Integer)
         Dim receiver As TcpClient
         Dim data(1024) As Byte
-        Dim cookie(3) As Byte
-        Dim t As Integer
-        Dim sent As Boolean
 
         GetAPAddNum(dev)
 
@@ -1686,9 +1615,6 @@ errhand1:
     Public Sub SendAPReset(dev As Integer)
         Dim receiver As TcpClient
         Dim data(1024) As Byte
-        Dim cookie(3) As Byte
-        Dim t As Integer
-        Dim sent As Boolean
 
         GetAPAddNum(dev)
 
