@@ -79,7 +79,7 @@ Module UDP
         Dim udpsocket As UdpClient
         Try
             Dim send(10) As Byte
-            Dim cookie(3) As Byte
+            Dim addressbytes(3) As Byte
             Dim sent As Byte
             Dim APAddress1 As IPAddress = New IPAddress(3)
             Dim APAddress2 As IPAddress = New IPAddress(3)
@@ -116,37 +116,37 @@ Module UDP
                 End If
                 t += 1
             Next
-            cookie(3) = &HFF
+            addressbytes(3) = &HFF
             ' serverIPs(0) and serverIPs(1) are read unconditionally, so a host with fewer than
             ' two addresses ends in the Catch. Entries 2 to 5 are read only when present.
-            cookie = serverIPs(0).GetAddressBytes
-            If cookie.Length > 2 Then cookie(3) = &HFF
-            ip1 = New IPAddress(cookie)
+            addressbytes = serverIPs(0).GetAddressBytes
+            If addressbytes.Length > 2 Then addressbytes(3) = &HFF
+            ip1 = New IPAddress(addressbytes)
             ip1 = serverIPs(0)
             Dim mybroadcast1 As IPEndPoint = New IPEndPoint(ip1, 7)
-            cookie = serverIPs(1).GetAddressBytes
-            If cookie.Length > 2 Then cookie(3) = &HFF
-            ip2 = New IPAddress(cookie)
+            addressbytes = serverIPs(1).GetAddressBytes
+            If addressbytes.Length > 2 Then addressbytes(3) = &HFF
+            ip2 = New IPAddress(addressbytes)
             ip2 = serverIPs(1)
             Dim mybroadcast2 As IPEndPoint = New IPEndPoint(ip2, 7)
-            If serverIPs.Length > 2 Then cookie = serverIPs(2).GetAddressBytes
-            If cookie.Length > 2 Then cookie(3) = &HFF
-            ip3 = New IPAddress(cookie)
+            If serverIPs.Length > 2 Then addressbytes = serverIPs(2).GetAddressBytes
+            If addressbytes.Length > 2 Then addressbytes(3) = &HFF
+            ip3 = New IPAddress(addressbytes)
             If serverIPs.Length > 2 Then ip3 = serverIPs(2)
             Dim mybroadcast3 As IPEndPoint = New IPEndPoint(ip3, 7)
-            If serverIPs.Length > 3 Then cookie = serverIPs(3).GetAddressBytes
-            If cookie.Length > 2 Then cookie(3) = &HFF
-            ip4 = New IPAddress(cookie)
+            If serverIPs.Length > 3 Then addressbytes = serverIPs(3).GetAddressBytes
+            If addressbytes.Length > 2 Then addressbytes(3) = &HFF
+            ip4 = New IPAddress(addressbytes)
             If serverIPs.Length > 3 Then ip4 = serverIPs(3)
             Dim mybroadcast4 As IPEndPoint = New IPEndPoint(ip4, 7)
-            If serverIPs.Length > 4 Then cookie = serverIPs(4).GetAddressBytes
-            If cookie.Length > 2 Then cookie(3) = &HFF
-            ip5 = New IPAddress(cookie)
+            If serverIPs.Length > 4 Then addressbytes = serverIPs(4).GetAddressBytes
+            If addressbytes.Length > 2 Then addressbytes(3) = &HFF
+            ip5 = New IPAddress(addressbytes)
             If serverIPs.Length > 4 Then ip5 = serverIPs(4)
             Dim mybroadcast5 As IPEndPoint = New IPEndPoint(ip5, 7)
-            If serverIPs.Length > 5 Then cookie = serverIPs(5).GetAddressBytes
-            If cookie.Length > 2 Then cookie(3) = &HFF
-            Dim ip6 As IPAddress = New IPAddress(cookie)
+            If serverIPs.Length > 5 Then addressbytes = serverIPs(5).GetAddressBytes
+            If addressbytes.Length > 2 Then addressbytes(3) = &HFF
+            Dim ip6 As IPAddress = New IPAddress(addressbytes)
             If serverIPs.Length > 4 Then ip6 = serverIPs(4)
             Dim mybroadcast6 As IPEndPoint = New IPEndPoint(ip6, 7)
             ' The discovery query is the 4-byte tag "MHAP" sent to port 7.
@@ -164,9 +164,9 @@ Module UDP
                 APAddress1 = Dns.GetHostEntry(MyHostName).AddressList(0)
                 APAddress1 = APAddress1.MapToIPv4
                 APAddress2 = APAddress1
-                cookie = APAddress2.GetAddressBytes
-                cookie(3) = &HFF
-                ip1 = New IPAddress(cookie)
+                addressbytes = APAddress2.GetAddressBytes
+                addressbytes(3) = &HFF
+                ip1 = New IPAddress(addressbytes)
                 APAddress = ip1.ToString
             End If
 
@@ -174,9 +174,9 @@ Module UDP
                 APAddress1 = Dns.GetHostEntry(MyHostName).AddressList(1)
                 APAddress1 = APAddress1.MapToIPv4
                 APAddress3 = APAddress1
-                cookie = APAddress3.GetAddressBytes
-                cookie(3) = &HFF
-                ip2 = New IPAddress(cookie)
+                addressbytes = APAddress3.GetAddressBytes
+                addressbytes(3) = &HFF
+                ip2 = New IPAddress(addressbytes)
                 APAddress = ip2.ToString
             End If
 
@@ -184,9 +184,9 @@ Module UDP
                 APAddress1 = Dns.GetHostEntry(MyHostName).AddressList(2)
                 APAddress1 = APAddress1.MapToIPv4
                 APAddress4 = APAddress1
-                cookie = APAddress4.GetAddressBytes
-                cookie(3) = &HFF
-                ip3 = New IPAddress(cookie)
+                addressbytes = APAddress4.GetAddressBytes
+                addressbytes(3) = &HFF
+                ip3 = New IPAddress(addressbytes)
                 APAddress = ip3.ToString
             End If
 
@@ -195,9 +195,9 @@ Module UDP
                 APAddress1 = APAddress1.MapToIPv4
 
                 APAddress5 = APAddress1
-                cookie = APAddress5.GetAddressBytes
-                cookie(3) = &HFF
-                ip4 = New IPAddress(cookie)
+                addressbytes = APAddress5.GetAddressBytes
+                addressbytes(3) = &HFF
+                ip4 = New IPAddress(addressbytes)
                 APAddress = ip4.ToString
             End If
 
@@ -205,9 +205,9 @@ Module UDP
                 APAddress1 = Dns.GetHostEntry(MyHostName).AddressList(4)
                 APAddress1 = APAddress1.MapToIPv4
                 APAddress5 = APAddress1
-                cookie = APAddress5.GetAddressBytes
-                cookie(3) = &HFF
-                ip5 = New IPAddress(cookie)
+                addressbytes = APAddress5.GetAddressBytes
+                addressbytes(3) = &HFF
+                ip5 = New IPAddress(addressbytes)
                 APAddress = ip5.ToString
             End If
 
@@ -215,9 +215,9 @@ Module UDP
                 APAddress1 = Dns.GetHostEntry(MyHostName).AddressList(5)
                 APAddress1 = APAddress1.MapToIPv4
                 APAddress5 = APAddress1
-                cookie = APAddress5.GetAddressBytes
-                cookie(3) = &HFF
-                ip6 = New IPAddress(cookie)
+                addressbytes = APAddress5.GetAddressBytes
+                addressbytes(3) = &HFF
+                ip6 = New IPAddress(addressbytes)
                 APAddress = ip6.ToString
             End If
 
@@ -241,14 +241,14 @@ Module UDP
                     ipx = ip2
                     ipy = ip3
                     ipz = ip4
-                    cookie(0) = &HFF
-                    cookie(1) = &HFF
-                    cookie(2) = &HFF
-                    cookie(3) = &HFF
-                    ip1 = New IPAddress(cookie)
-                    ip2 = New IPAddress(cookie)
-                    ip3 = New IPAddress(cookie)
-                    ip4 = New IPAddress(cookie)
+                    addressbytes(0) = &HFF
+                    addressbytes(1) = &HFF
+                    addressbytes(2) = &HFF
+                    addressbytes(3) = &HFF
+                    ip1 = New IPAddress(addressbytes)
+                    ip2 = New IPAddress(addressbytes)
+                    ip3 = New IPAddress(addressbytes)
+                    ip4 = New IPAddress(addressbytes)
                 Else
                     togg += 1
                     If togg > 3 Then togg = 0
@@ -256,35 +256,35 @@ Module UDP
                     ' A saved address whose first byte is &HA9 is replaced by &HA9.&HFE.&HFF.&HFF
                     ' before use.
                     If csav(0) = &HA9 Then
-                        cookie(0) = &HA9
-                        cookie(1) = &HFE
-                        cookie(2) = &HFF
-                        cookie(3) = &HFF
-                        ips = New IPAddress(cookie)
+                        addressbytes(0) = &HA9
+                        addressbytes(1) = &HFE
+                        addressbytes(2) = &HFF
+                        addressbytes(3) = &HFF
+                        ips = New IPAddress(addressbytes)
                     End If
                     csav = ipx.GetAddressBytes
                     If csav(0) = &HA9 Then
-                        cookie(0) = &HA9
-                        cookie(1) = &HFE
-                        cookie(2) = &HFF
-                        cookie(3) = &HFF
-                        ipx = New IPAddress(cookie)
+                        addressbytes(0) = &HA9
+                        addressbytes(1) = &HFE
+                        addressbytes(2) = &HFF
+                        addressbytes(3) = &HFF
+                        ipx = New IPAddress(addressbytes)
                     End If
                     csav = ipy.GetAddressBytes
                     If csav(0) = &HA9 Then
-                        cookie(0) = &HA9
-                        cookie(1) = &HFE
-                        cookie(2) = &HFF
-                        cookie(3) = &HFF
-                        ipy = New IPAddress(cookie)
+                        addressbytes(0) = &HA9
+                        addressbytes(1) = &HFE
+                        addressbytes(2) = &HFF
+                        addressbytes(3) = &HFF
+                        ipy = New IPAddress(addressbytes)
                     End If
                     csav = ipz.GetAddressBytes
                     If csav(0) = &HA9 Then
-                        cookie(0) = &HA9
-                        cookie(1) = &HFE
-                        cookie(2) = &HFF
-                        cookie(3) = &HFF
-                        ipz = New IPAddress(cookie)
+                        addressbytes(0) = &HA9
+                        addressbytes(1) = &HFE
+                        addressbytes(2) = &HFF
+                        addressbytes(3) = &HFF
+                        ipz = New IPAddress(addressbytes)
                     End If
                     ip1 = ips
                     ip2 = ipx
@@ -489,18 +489,18 @@ Module UDP
     Public Sub ListenToDFROnce()
         Dim udpsocket As UdpClient
         Dim send(10) As Byte
-        Dim cookie(3) As Byte
+        Dim addressbytes(3) As Byte
         Dim sent As Byte
         Dim receiver As IPEndPoint
         Dim t As Integer
         Try
             'careful this might need to be adjusted
-            cookie(0) = 192
-            cookie(1) = 168
-            cookie(2) = 15
-            cookie(3) = 255
+            addressbytes(0) = 192
+            addressbytes(1) = 168
+            addressbytes(2) = 15
+            addressbytes(3) = 255
 
-            Dim ipx As IPAddress = New IPAddress(cookie)
+            Dim ipx As IPAddress = New IPAddress(addressbytes)
             'now do the send
             send(0) = &H4D 'M
             send(1) = &H48 'H
@@ -598,20 +598,20 @@ Module UDP
 
     Public Sub RequestMondoCRC()
         Dim udpsocket As UdpClient
-        Dim thing(10) As Byte
+        Dim send(10) As Byte
         'careful this might need to be adjusted
 
-        Dim cookie(3) As Byte
-        cookie(0) = 192
-        cookie(1) = 168
-        cookie(2) = 15
-        cookie(3) = 255
+        Dim addressbytes(3) As Byte
+        addressbytes(0) = 192
+        addressbytes(1) = 168
+        addressbytes(2) = 15
+        addressbytes(3) = 255
 
-        Dim ipx As IPAddress = New IPAddress(cookie)
-        thing(0) = &H43 'C
-        thing(1) = &H52 'R
-        thing(2) = &H43 'C
-        thing(3) = &H43 'C
+        Dim ipx As IPAddress = New IPAddress(addressbytes)
+        send(0) = &H43 'C
+        send(1) = &H52 'R
+        send(2) = &H43 'C
+        send(3) = &H43 'C
 
 
         Try
@@ -619,7 +619,7 @@ Module UDP
 
             Dim receiver As IPEndPoint = New IPEndPoint(ipx, 7)
 
-            udpsocket.Send(thing, 4, receiver)
+            udpsocket.Send(send, 4, receiver)
             ' Port 10001 is let go before ListenForCRC binds it for the reply.
             udpsocket.Close()
 
@@ -646,14 +646,14 @@ Module UDP
     ''' </summary>
     Public Sub BroadcastToDFR()
         Dim udpsocket As UdpClient
-        Dim thing(10) As Byte
+        Dim send(10) As Byte
         'careful this might need to be adjusted
 
         Dim ipx As IPAddress = IPAddress.Parse(My.Settings.BroadcastAddress)
-        thing(0) = &H4D 'M
-        thing(1) = &H48 'H
-        thing(2) = &H41 'A
-        thing(3) = &H50 'P
+        send(0) = &H4D 'M
+        send(1) = &H48 'H
+        send(2) = &H41 'A
+        send(3) = &H50 'P
 
 
         Try
@@ -662,7 +662,7 @@ Module UDP
 
             Dim receiver As IPEndPoint = New IPEndPoint(ipx, 7)
 
-            udpsocket.Send(thing, 4, receiver)
+            udpsocket.Send(send, 4, receiver)
 
         Catch ex As Exception
             SearchThreadDone = True
@@ -877,25 +877,25 @@ errhand1:
     End Sub
 
     Public Sub GetAPAddNum(apnum As Integer)
-        Dim apcookie(3) As Byte
+        Dim apaddressbytes(3) As Byte
         Dim first As Integer = InStr(BLAddressList(apnum), ".", CompareMethod.Binary)
         Dim helper As String = Mid(BLAddressList(apnum), 1, first - 1)
-        apcookie(0) = CByte(helper)
+        apaddressbytes(0) = CByte(helper)
         first = first + 1
         Dim currfirst As Integer = first
         first = InStr(first, BLAddressList(apnum), ".", CompareMethod.Binary)
         helper = Mid(BLAddressList(apnum), currfirst, first - currfirst)
-        apcookie(1) = CByte(helper)
+        apaddressbytes(1) = CByte(helper)
         first = first + 1
         currfirst = first
         first = InStr(first, BLAddressList(apnum), ".", CompareMethod.Binary)
         helper = Mid(BLAddressList(apnum), currfirst, first - currfirst)
-        apcookie(2) = CByte(helper)
+        apaddressbytes(2) = CByte(helper)
         first = first + 1
         currfirst = first
         helper = Mid(BLAddressList(apnum), currfirst)
-        apcookie(3) = CByte(helper)
-        APAddnum = New IPAddress(apcookie)
+        apaddressbytes(3) = CByte(helper)
+        APAddnum = New IPAddress(apaddressbytes)
     End Sub
 
     ''' <summary>
@@ -1280,14 +1280,14 @@ errhand1:
     Public Sub WaitForErase()
         Dim listener As TcpClient
         Dim data(1024) As Byte
-        Dim cookie(3) As Byte
+        Dim addressbytes(3) As Byte
 
-        cookie(0) = 192
-        cookie(1) = 168
-        cookie(2) = 15
-        cookie(3) = 69
+        addressbytes(0) = 192
+        addressbytes(1) = 168
+        addressbytes(2) = 15
+        addressbytes(3) = 69
 
-        Dim ipx As IPAddress = New IPAddress(cookie)
+        Dim ipx As IPAddress = New IPAddress(addressbytes)
         Try
             listener = New TcpClient
 
@@ -1382,15 +1382,15 @@ errhand1:
     End Sub
     Public Sub ListenToWIFI()
         Dim listener As TcpListener
-        Dim cookie(3) As Byte
+        Dim addressbytes(3) As Byte
 
         Try
-            cookie(0) = 192
-            cookie(1) = 168
-            cookie(2) = 15
-            cookie(3) = 69
+            addressbytes(0) = 192
+            addressbytes(1) = 168
+            addressbytes(2) = 15
+            addressbytes(3) = 69
 
-            Dim ipx As IPAddress = New IPAddress(cookie)
+            Dim ipx As IPAddress = New IPAddress(addressbytes)
             Dim endpoint As IPEndPoint = New IPEndPoint(ipx, 7)
             listener = New TcpListener(endpoint)
             listener.Start()
