@@ -954,8 +954,7 @@ errhand1:
         data(63) = DockMacAddress(2) 'address
         data(64) = DockMacAddress(3) 'address
         data(65) = DockMacAddress(4) 'address
-        ' &H42 is byte 66, the last of the 67 bytes written.
-        data(&H42) = DockMacAddress(5) 'address
+        data(66) = DockMacAddress(5) 'address
         Try
 
             receiver = New TcpClient
@@ -1032,7 +1031,7 @@ errhand1:
         data(63) = DIMacAddress(2) 'address
         data(64) = DIMacAddress(3) 'address
         data(65) = DIMacAddress(4) 'address
-        data(&H42) = DIMacAddress(5) 'address
+        data(66) = DIMacAddress(5) 'address
         Try
 
             receiver = New TcpClient
@@ -1108,7 +1107,7 @@ errhand1:
         data(63) = DIMacAddress(2) 'address
         data(64) = DIMacAddress(3) 'address
         data(65) = DIMacAddress(4) 'address
-        data(&H42) = DIMacAddress(5) 'address
+        data(66) = DIMacAddress(5) 'address
         Try
 
             receiver = New TcpClient
@@ -1552,7 +1551,7 @@ errhand1:
         data(63) = MacAddress(2) 'address
         data(64) = MacAddress(3) 'address
         data(65) = MacAddress(4) 'address
-        data(&H42) = MacAddress(5) 'address
+        data(66) = MacAddress(5) 'address
         Try
 
             receiver = New TcpClient
