@@ -747,7 +747,6 @@ Errhelper:
         On Error GoTo errhand1
         Dim mondodialog As New OpenFileDialog
 
-        On Error GoTo errhand1
         mondodialog.Filter = "Mondo files (*.mdo)|*.mdo|All files (*.*)|*.*"
         mondodialog.FilterIndex = 0
         mondodialog.RestoreDirectory = True
